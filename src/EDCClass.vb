@@ -237,6 +237,12 @@ Public Class EDCClass
 
         Wr = _WebRef
         FName = _FileName
+        ' A page download with a generated prefix fetches and saves the dated file under WebRef.
+        If _AddFname And (_SubKey = "" Or _PNode = "") Then
+            FName = BuildFname()
+            Wr = _WebRef & FName
+        End If
+        _WebRefUsed = Wr
         FPath = Application.StartupPath
         WResult = False
         Dim WebText As String
