@@ -3,8 +3,4 @@ Public Class dialogVersion
     Private Sub dialogVersion_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         lblVersion.Text = "Version " & GetType(dialogVersion).Assembly.GetName().Version.ToString(2)
     End Sub
-
-    Private Sub btnOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOK.Click
-        Me.Close()
-    End Sub
 End Class
