@@ -71,13 +71,13 @@ Public Class EDC45Params
         If idx < 0 Then Exit Sub
 
         tmpEDC(idx).WebRef = tbWebRef.Text
-        ' CInt rounds to even, so "2.5" is stored as 2.
-        tmpEDC(idx).UpdMin = CInt(tbUpdMin.Text)
+        ' CInt rounds to even, so "2.5" is stored as 2. A box that holds no number keeps the value it had.
+        If IsNumeric(tbUpdMin.Text) Then tmpEDC(idx).UpdMin = CInt(tbUpdMin.Text)
         tmpEDC(idx).OnceDaily = cbOnceDaily.Checked
         tmpEDC(idx).AddFname = cbAddFname.Checked
         tmpEDC(idx).FileName = tbFileName.Text
         tmpEDC(idx).TextFileName = tbTextFileName.Text
-        tmpEDC(idx).MinSize = CInt(tbMinSize.Text)
+        If IsNumeric(tbMinSize.Text) Then tmpEDC(idx).MinSize = CInt(tbMinSize.Text)
         tmpEDC(idx).PNode = tbPNode.Text
         tmpEDC(idx).SubKey = tbSubKey.Text
 

@@ -76,6 +76,16 @@ Public Class MainWindowTests
         Dialog.btnCancel.PerformClick()
 
         Assert.Equal(Updated, Main.EDCInfo.Take(3).Select(AddressOf Describe))
+
+        ' A box left empty or not a number keeps the value it had.
+        Main.UpdateParametersToolStripMenuItem.PerformClick()
+        Dialog = Application.OpenForms.OfType(Of EDC45Params).Single()
+        Dialog.tbMinSize.Text = "many"
+        Dialog.cbSection.SelectedIndex = 1
+        Dialog.tbUpdMin.Text = ""
+        Dialog.btnUpdate.PerformClick()
+
+        Assert.Equal(Updated, Main.EDCInfo.Take(3).Select(AddressOf Describe))
     End Sub
 
     <Fact>
