@@ -214,7 +214,7 @@ Public Class EDCClass
             _Running = True
             T = New Thread(AddressOf GetWebInfo)
             T.Start()
-            While T.ThreadState <> ThreadState.Running
+            While T.ThreadState = ThreadState.Unstarted
                 Application.DoEvents()
             End While
             T.ThreadState.ToString()
@@ -324,12 +324,11 @@ Public Class EDCClass
                     ' This sets TLS 1.2 for the whole process. It has to be in place before
                     ' DownloadString opens the connection.
                     System.Net.ServicePointManager.SecurityProtocol = System.Net.SecurityProtocolType.Tls12
-                    ' WResult starts True so that only a failed download turns it off.
+                    ' WResult starts True so that only a failure turns it off.
                     WResult = True
                     ret = ""
                     Try
                         ret = wc.DownloadString(OURLTxt)
-                        wc.Dispose()
                     Catch ex As Exception
                         _ErrorMsg = ex.Message
                         ' A rejected key is only detectable from the "(401)" text in the exception
@@ -339,6 +338,7 @@ Public Class EDCClass
                         End If
                         WResult = False
                     End Try
+                    wc.Dispose()
 
                     If WResult Then
                         'build a text string in CSV format with time, pnode_name, total_lmp_da
@@ -475,6 +475,7 @@ Public Class EDCClass
                                 End If
                             Catch exDA As Exception
                                 _ErrorMsg = exDA.ToString
+                                WResult = False
                             End Try
 
                         End If '' If WResult Then   'once we have a list of data from web site, read it and reformat to fit final csv file format
@@ -498,7 +499,6 @@ Public Class EDCClass
                     ret = ""
                     Try
                         ret = wc.DownloadString(OURLTxt)
-                        wc.Dispose()
                     Catch ex As Exception
                         _ErrorMsg = ex.Message
                         If InStr(ex.Message, "(401)") > 0 Then
@@ -506,6 +506,7 @@ Public Class EDCClass
                         End If
                         WResult = False
                     End Try
+                    wc.Dispose()
 
                     If WResult Then
                         'build a text string in CSV format with date, time, pnode_id, pnode_name, total_lmp_rt
@@ -568,6 +569,7 @@ Public Class EDCClass
                                     End If
                                 Catch exRR As Exception
                                     _ErrorMsg = exRR.ToString
+                                    WResult = False
                                 End Try
                             End If
 

@@ -60,6 +60,27 @@ Public Class ScheduleTests
     End Sub
 
     <Fact>
+    Public Sub WebApiFileThatCannotBeWrittenIsAnErrorAndTriedAgainAfterUpdMin()
+        ' A folder under the file's name stops the write.
+        Dim FName As String = Tomorrow.ToString("yyyyMMdd") & "-da.csv"
+        Directory.CreateDirectory(Path.Combine(StartupPath, FName))
+        Try
+            For Each Job As String() In {New String() {"DayAhead", "-da.csv", DayAheadJson(24)},
+                    New String() {"RealTime", FName, "{""items"":[{""datetime_beginning_utc"":""2026-12-14T15:00:00"",""pnode_id"":1,""pnode_name"":""A"",""total_lmp_rt"":3}]}"}}
+                Using Source As New WebSource(200, Job(2))
+                    Dim Schedule As New EDCClass(Job(0), Source.Url, 5, True, False, Job(1), "", 0, Date.Now, "51291", "key1")
+                    RunToEnd(Schedule)
+                    Assert.NotEqual("", Schedule.ErrorMsg)
+                    Assert.Equal("", Schedule.SuccessFName)
+                    Assert.InRange(Schedule.NextTry, Date.Now.AddMinutes(4.9), Date.Now.AddMinutes(5))
+                End Using
+            Next
+        Finally
+            Directory.Delete(Path.Combine(StartupPath, FName))
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub RealTimeFromTheWebApiWritesTheNewestHourInLocalTime()
         Using Source As New WebSource(200, "{""items"":[" &
                 "{""datetime_beginning_utc"":""2026-12-14T15:00:00"",""pnode_id"":51291,""pnode_name"":""NODE A"",""total_lmp_rt"":31.5}," &
