@@ -217,7 +217,6 @@ Public Class EDCClass
             While T.ThreadState = ThreadState.Unstarted
                 Application.DoEvents()
             End While
-            T.ThreadState.ToString()
             While T.ThreadState = ThreadState.Running
                 Application.DoEvents()
             End While
@@ -388,7 +387,7 @@ Public Class EDCClass
                             Data1(16, 1) = hURL
                             Dim reader As New StringReader(CSVText)
                             Dim HourNum As Integer
-                            Dim StrVal As String, TextVal As String
+                            Dim TextVal As String
                             Dim DArray As String()
                             Dim j As Int16
                             i = 1
@@ -425,12 +424,10 @@ Public Class EDCClass
 
                             'build a CSV file to write to file DA9 format
                             line = ""
-                            StrVal = ""
                             TextVal = ""
                             i = 1
                             Do
                                 TextVal = ""
-                                StrVal = ""
                                 j = 1
                                 Do
                                     ' Commas are only emitted before a filled cell, so every row
@@ -441,8 +438,7 @@ Public Class EDCClass
                                         line += TextVal & Data1(i, j)
                                         TextVal = ""
                                     End If
-                                    StrVal = ","
-                                    TextVal += StrVal
+                                    TextVal += ","
                                     j = j + 1
                                 Loop Until j > 80
 
