@@ -41,7 +41,7 @@ Public Class EDC45Params
         tbMinSize.Text = tmpEDC(idx).MinSize.ToString()
         tbPNode.Text = tmpEDC(idx).PNode
         tbSubKey.Text = tmpEDC(idx).SubKey
-        currentParam = CInt(idx)
+        currentParam = idx
     End Sub
 
     Public Sub BuildParamList()
@@ -67,7 +67,7 @@ Public Class EDC45Params
     End Sub
 
     Public Sub SaveParams()
-        Dim idx As Integer = CInt(currentParam)
+        Dim idx As Integer = currentParam
         If idx < 0 Then Exit Sub
 
         tmpEDC(idx).WebRef = tbWebRef.Text

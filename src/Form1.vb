@@ -168,10 +168,10 @@ Public Class Form1
                     DOTWriter.WriteString(.MinSize.ToString)
                     DOTWriter.WriteEndElement()
                     DOTWriter.WriteStartElement("PricingNodeID")
-                    DOTWriter.WriteString(.PNode.ToString)
+                    DOTWriter.WriteString(.PNode)
                     DOTWriter.WriteEndElement()
                     DOTWriter.WriteStartElement("SubscriptionKey")
-                    DOTWriter.WriteString(.SubKey.ToString)
+                    DOTWriter.WriteString(.SubKey)
                     DOTWriter.WriteEndElement()
                     DOTWriter.WriteEndElement()
                 End With
