@@ -26,8 +26,8 @@ Partial Class Form1
         Me.tbPath = New System.Windows.Forms.TextBox()
         Me.Label1 = New System.Windows.Forms.Label()
         Me.Label2 = New System.Windows.Forms.Label()
-        Me.label98 = New System.Windows.Forms.Label()
-        Me.label99 = New System.Windows.Forms.Label()
+        Me.Label19 = New System.Windows.Forms.Label()
+        Me.Label20 = New System.Windows.Forms.Label()
         Me.Label5 = New System.Windows.Forms.Label()
         Me.tbLDR1 = New System.Windows.Forms.TextBox()
         Me.tbLSR1 = New System.Windows.Forms.TextBox()
@@ -37,7 +37,7 @@ Partial Class Form1
         Me.tbAU1 = New System.Windows.Forms.TextBox()
         Me.GroupBox1 = New System.Windows.Forms.GroupBox()
         Me.tbFN1 = New System.Windows.Forms.TextBox()
-        Me.label18 = New System.Windows.Forms.Label()
+        Me.Label18 = New System.Windows.Forms.Label()
         Me.Label9 = New System.Windows.Forms.Label()
         Me.Label8 = New System.Windows.Forms.Label()
         Me.Label7 = New System.Windows.Forms.Label()
@@ -107,23 +107,23 @@ Partial Class Form1
         Me.Label2.TabIndex = 0
         Me.Label2.Text = "Last data retrieval attempt"
         '
-        'label98
+        'Label19
         '
-        Me.label98.AutoSize = True
-        Me.label98.Location = New System.Drawing.Point(326, 20)
-        Me.label98.Name = "label98"
-        Me.label98.Size = New System.Drawing.Size(120, 13)
-        Me.label98.TabIndex = 1
-        Me.label98.Text = "Last successful retrieval"
+        Me.Label19.AutoSize = True
+        Me.Label19.Location = New System.Drawing.Point(326, 20)
+        Me.Label19.Name = "Label19"
+        Me.Label19.Size = New System.Drawing.Size(120, 13)
+        Me.Label19.TabIndex = 1
+        Me.Label19.Text = "Last successful retrieval"
         '
-        'label99
+        'Label20
         '
-        Me.label99.AutoSize = True
-        Me.label99.Location = New System.Drawing.Point(23, 65)
-        Me.label99.Name = "label99"
-        Me.label99.Size = New System.Drawing.Size(107, 13)
-        Me.label99.TabIndex = 2
-        Me.label99.Text = "Next retrieval attempt"
+        Me.Label20.AutoSize = True
+        Me.Label20.Location = New System.Drawing.Point(23, 65)
+        Me.Label20.Name = "Label20"
+        Me.Label20.Size = New System.Drawing.Size(107, 13)
+        Me.Label20.TabIndex = 2
+        Me.Label20.Text = "Next retrieval attempt"
         '
         'Label5
         '
@@ -191,7 +191,7 @@ Partial Class Form1
         'GroupBox1
         '
         Me.GroupBox1.Controls.Add(Me.tbFN1)
-        Me.GroupBox1.Controls.Add(Me.label18)
+        Me.GroupBox1.Controls.Add(Me.Label18)
         Me.GroupBox1.Controls.Add(Me.tbAU1)
         Me.GroupBox1.Controls.Add(Me.Label6)
         Me.GroupBox1.Controls.Add(Me.tbWR1)
@@ -199,8 +199,8 @@ Partial Class Form1
         Me.GroupBox1.Controls.Add(Me.tbLSR1)
         Me.GroupBox1.Controls.Add(Me.tbLDR1)
         Me.GroupBox1.Controls.Add(Me.Label5)
-        Me.GroupBox1.Controls.Add(Me.label99)
-        Me.GroupBox1.Controls.Add(Me.label98)
+        Me.GroupBox1.Controls.Add(Me.Label20)
+        Me.GroupBox1.Controls.Add(Me.Label19)
         Me.GroupBox1.Controls.Add(Me.Label2)
         Me.GroupBox1.Location = New System.Drawing.Point(19, 83)
         Me.GroupBox1.Name = "GroupBox1"
@@ -218,14 +218,14 @@ Partial Class Form1
         Me.tbFN1.Size = New System.Drawing.Size(136, 20)
         Me.tbFN1.TabIndex = 11
         '
-        'label18
+        'Label18
         '
-        Me.label18.AutoSize = True
-        Me.label18.Location = New System.Drawing.Point(326, 42)
-        Me.label18.Name = "label18"
-        Me.label18.Size = New System.Drawing.Size(52, 13)
-        Me.label18.TabIndex = 10
-        Me.label18.Text = "File name"
+        Me.Label18.AutoSize = True
+        Me.Label18.Location = New System.Drawing.Point(326, 42)
+        Me.Label18.Name = "Label18"
+        Me.Label18.Size = New System.Drawing.Size(52, 13)
+        Me.Label18.TabIndex = 10
+        Me.Label18.Text = "File name"
         '
         'Label9
         '
@@ -592,8 +592,8 @@ Partial Class Form1
     Friend WithEvents tbPath As System.Windows.Forms.TextBox
     Friend WithEvents Label1 As System.Windows.Forms.Label
     Friend WithEvents Label2 As System.Windows.Forms.Label
-    Friend WithEvents label98 As System.Windows.Forms.Label
-    Friend WithEvents label99 As System.Windows.Forms.Label
+    Friend WithEvents Label19 As System.Windows.Forms.Label
+    Friend WithEvents Label20 As System.Windows.Forms.Label
     Friend WithEvents Label5 As System.Windows.Forms.Label
     Friend WithEvents tbLDR1 As System.Windows.Forms.TextBox
     Friend WithEvents tbLSR1 As System.Windows.Forms.TextBox
@@ -635,7 +635,7 @@ Partial Class Form1
     Friend WithEvents tbError As System.Windows.Forms.TextBox
     Friend WithEvents Label15 As System.Windows.Forms.Label
     Friend WithEvents tbFN1 As System.Windows.Forms.TextBox
-    Friend WithEvents label18 As System.Windows.Forms.Label
+    Friend WithEvents Label18 As System.Windows.Forms.Label
     Friend WithEvents tbFN2 As System.Windows.Forms.TextBox
     Friend WithEvents Label16 As System.Windows.Forms.Label
     Friend WithEvents tbFN3 As System.Windows.Forms.TextBox
