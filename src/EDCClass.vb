@@ -375,19 +375,19 @@ Public Class EDCClass
                         End Try
 
                         If WResult Then   'once we have a list of data from web site, read it and reformat to fit final csv file format
-                            Dim line As String
+                            Dim FileText As String
                             ' Indexes run from 0 to 16 and 0 to 80, but the output loop reads only
                             ' rows 1 to 16 and columns 1 to 80. Row and column 0 are never written
                             ' out. Rows 2, 4, 6 and 8 to 15 come out as empty lines.
-                            Dim Data1(16, 80) As String
-                            Data1(1, 1) = "Day Ahead Hourly LMP Values for " & hURL
-                            Data1(3, 1) = "Start of Day"
-                            Data1(5, 1) = "End of Day Ahead Energy Price Data"
-                            Data1(7, 1) = "Start of Day Ahead LMP Data"
-                            Data1(16, 1) = hURL
+                            Dim Cells(16, 80) As String
+                            Cells(1, 1) = "Day Ahead Hourly LMP Values for " & hURL
+                            Cells(3, 1) = "Start of Day"
+                            Cells(5, 1) = "End of Day Ahead Energy Price Data"
+                            Cells(7, 1) = "Start of Day Ahead LMP Data"
+                            Cells(16, 1) = hURL
                             Dim reader As New StringReader(CSVText)
-                            Dim HourNum As Integer
-                            Dim TextVal As String
+                            Dim HourCol As Integer
+                            Dim Commas As String
                             Dim DArray As String()
                             Dim j As Int16
                             i = 1
@@ -399,8 +399,8 @@ Public Class EDCClass
                                     ' i*100. For i=1 these are columns 8 to 10 with "100", and for
                                     ' i=24 they are columns 77 to 79 with "2400". The highest
                                     ' column stays inside the 80 declared.
-                                    HourNum = (i * 3) + j + 4
-                                    Data1(7, HourNum) = (i * 100).ToString
+                                    HourCol = (i * 3) + j + 4
+                                    Cells(7, HourCol) = (i * 100).ToString
                                     j = j + 1
                                 Loop Until j > 3
 
@@ -409,49 +409,49 @@ Public Class EDCClass
                                 ' Row 16 starts with the date, the node and the node name taken
                                 ' from the first hour only.
                                 If i = 1 Then
-                                    Data1(16, 1) = hURL
-                                    Data1(16, 2) = PNode
-                                    Data1(16, 3) = DArray(1)
+                                    Cells(16, 1) = hURL
+                                    Cells(16, 2) = PNode
+                                    Cells(16, 3) = DArray(1)
                                 End If
                                 ' The price for hour i goes in the first of its three columns: i=1
                                 ' goes to column 8 and i=24 to column 77. The other two columns in
                                 ' row 16 stay empty.
-                                HourNum = (i * 3) + 5
-                                Data1(16, HourNum) = DArray(2)
+                                HourCol = (i * 3) + 5
+                                Cells(16, HourCol) = DArray(2)
 
                                 i = i + 1
                             Loop Until i > 24
 
                             'build a CSV file to write to file DA9 format
-                            line = ""
-                            TextVal = ""
+                            FileText = ""
+                            Commas = ""
                             i = 1
                             Do
-                                TextVal = ""
+                                Commas = ""
                                 j = 1
                                 Do
                                     ' Commas are only emitted before a filled cell, so every row
                                     ' ends at its last filled cell with no trailing commas. In row
                                     ' 16 the gap from column 3 to column 8 becomes five commas,
                                     ' which is four empty fields.
-                                    If Data1(i, j) IsNot Nothing Then
-                                        line += TextVal & Data1(i, j)
-                                        TextVal = ""
+                                    If Cells(i, j) IsNot Nothing Then
+                                        FileText += Commas & Cells(i, j)
+                                        Commas = ""
                                     End If
-                                    TextVal += ","
+                                    Commas += ","
                                     j = j + 1
                                 Loop Until j > 80
 
-                                line += vbCrLf
+                                FileText += vbCrLf
                                 i = i + 1
                             Loop Until i > 16
                             ' write the data to a file
                             Try
-                                System.IO.File.WriteAllText(FPath + "\" + FName, line)
+                                System.IO.File.WriteAllText(FPath + "\" + FName, FileText)
                                 WResult = True
                                 '*********************************
                                 ' do copies in other loacations
-                                BuildDupInDirs(_Section, FPath, line, FName)
+                                BuildDupInDirs(_Section, FPath, FileText, FName)
 
                                 ' save a file with the change time for monitoring/alarms
                                 If _TextFileName > "" Then
