@@ -1,6 +1,3 @@
-Imports System
-Imports System.Collections.Generic
-Imports System.Linq
 Imports System.Threading
 Imports System.Net
 Imports System.IO
@@ -280,7 +277,6 @@ Public Class EDCClass
                         Try
                             Tmp = DateTime.Now.ToString
                             System.IO.File.WriteAllText(FPath + "\" + _TextFileName, Tmp)
-                            WResult = True
                             ' An empty Section keeps BuildDupInDirs from clearing old files while
                             ' it copies the timestamp.
                             BuildDupInDirs("", FPath, Tmp, TextFileName)
@@ -458,7 +454,6 @@ Public Class EDCClass
                                     Try
                                         Tmp = DateTime.Now.ToString
                                         System.IO.File.WriteAllText(FPath + "\" + _TextFileName, Tmp)
-                                        WResult = True
                                         BuildDupInDirs("", FPath, Tmp, TextFileName)
                                     Catch exDA9T As Exception
                                         _ErrorMsg = exDA9T.ToString
@@ -557,7 +552,6 @@ Public Class EDCClass
                                         Try
                                             Tmp = DateTime.Now.ToString
                                             System.IO.File.WriteAllText(FPath + "\" + _TextFileName, Tmp)
-                                            WResult = True
                                             BuildDupInDirs("", FPath, Tmp, TextFileName)
                                         Catch exRRT As Exception
                                             _ErrorMsg = exRRT.ToString
@@ -628,7 +622,7 @@ Public Class EDCClass
         For i = 1 To 20
             ' Chr(i + 64) gives the letters A through T, so the copies go into GAOM_A to GAOM_T
             ' under Path.
-            TDir = Path & "\GAOM_" & (Chr(i + 64))
+            TDir = Path & "\GAOM_" & Chr(i + 64)
             If Not IO.Directory.Exists(TDir) Then
                 ' A failed create is ignored. The Exists check below then skips that folder.
                 Try
