@@ -269,7 +269,7 @@ Public Class EDCClass
                     System.IO.File.WriteAllText(FPath + "\" + FName, WebText)
                     WResult = True
                     '*********************************
-                    ' do copies in other loacations
+                    ' do copies in other locations
                     BuildDupInDirs(_Section, FPath, WebText, FName)
 
                     ' save a file with the change time for monitoring/alarms
@@ -446,7 +446,7 @@ Public Class EDCClass
                                 System.IO.File.WriteAllText(FPath + "\" + FName, FileText)
                                 WResult = True
                                 '*********************************
-                                ' do copies in other loacations
+                                ' do copies in other locations
                                 BuildDupInDirs(_Section, FPath, FileText, FName)
 
                                 ' save a file with the change time for monitoring/alarms
@@ -544,7 +544,7 @@ Public Class EDCClass
                                     System.IO.File.WriteAllText(FPath + "\" + FName, LineD)
                                     WResult = True
                                     '*********************************
-                                    ' do copies in other loacations
+                                    ' do copies in other locations
                                     BuildDupInDirs(_Section, FPath, LineD, FName)
 
                                     ' save a file with the change time for monitoring/alarms
@@ -618,7 +618,7 @@ Public Class EDCClass
         Dim i As Integer
         Dim TDir As String
 
-        'do copies in other loacations
+        'do copies in other locations
         For i = 1 To 20
             ' Chr(i + 64) gives the letters A through T, so the copies go into GAOM_A to GAOM_T
             ' under Path.

@@ -26,7 +26,7 @@ Public Class Form1
     ''' </summary>
     Private Sub xTimerTick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles xTimer.Tick
         Dim StartNow As Boolean = False
-        For i = 0 To 2 'This is the soonest a call can start, is we conclude that there is nothing to do, we can skip the rest
+        For i = 0 To 2 'This is the soonest a call can start, if we conclude that there is nothing to do, we can skip the rest
             ' Only one Execute starts per tick, so any other schedule that is due waits for a
             ' later tick one second on.
             If Date.Now > EDCInfo(i).NextTry AndAlso (Not StartNow And Not EDCInfo(i).Running) Then 'test to see if is time to attempt a call, and make sure that one is not already running. Also make sure that this is the first location that calls to start while this pass through the array
@@ -35,7 +35,7 @@ Public Class Form1
             End If
             ' The form is refreshed only after a run has finished, and Change is cleared
             ' afterwards so each result is shown once.
-            If EDCInfo(i).Change And Not EDCInfo(i).Running Then 'Check and see if the class has just finished processing, if so, then updated the form and reset the flag
+            If EDCInfo(i).Change And Not EDCInfo(i).Running Then 'Check and see if the class has just finished processing, if so, then update the form and reset the flag
                 Select Case i
                     Case 0
                         If EDCInfo(i).NotTried Then 'Has never tried, so just blank these out
@@ -232,7 +232,7 @@ Public Class Form1
                     ' SubscriptionKey stays empty even when it is present in the file.
                     ASubKey = nodeList(0).Item("SubscriptionKey").InnerText
                 Catch ex As Exception
-                    'don not have those values yet, just use the empty strings that we initialized them to
+                    'do not have those values yet, just use the empty strings that we initialized them to
                 End Try
                 EDCInfo(i) = New EDCClass(Node, AWebRef, AUpdMin, AOnceDaily, AAddFname, AFileName, ATextFileName, AMinSize, AttemptDt, APricingNodeId, ASubKey)
             Else 'Use the defaults
